@@ -66,8 +66,9 @@ Public Class frmMain
         End With
 
         Try
-            'ウィンドウサイズ、位置の保存
-            clsFormInfo.SaveFromSize(Me.Name, Me.Left, Me.Top, Me.Width, Me.Height, Me.WindowState)
+            'ウィンドウサイズ、位置の保存(最小化・最大化中は通常時のサイズ、位置)
+            Dim aBounds As System.Drawing.Rectangle = If(Me.WindowState = FormWindowState.Normal, Me.Bounds, Me.RestoreBounds)
+            clsFormInfo.SaveFromSize(Me.Name, aBounds.Left, aBounds.Top, aBounds.Width, aBounds.Height, Me.WindowState)
 
             WriteTraceLog(aClassName & "." & aMethodName & "-----終了-----")
         Catch ex As Exception
@@ -416,21 +417,26 @@ Public Class frmMain
                     ' this format.
                     If aText.Substring(aCnt, 1) = "=" Then
                         aOutput += "=3D"
-                    ElseIf Asc(aText.Substring(aCnt, 1)) = 9 Then
+                    ElseIf AscW(aText.Substring(aCnt, 1)) = 9 Then
                         aOutput += aText.Substring(aCnt, 1)
-                    ElseIf Asc(aText.Substring(aCnt, 1)) = 10 Then
+                    ElseIf AscW(aText.Substring(aCnt, 1)) = 10 Then
                         aOutput += aText.Substring(aCnt, 1)
-                    ElseIf Asc(aText.Substring(aCnt, 1)) = 13 Then
+                    ElseIf AscW(aText.Substring(aCnt, 1)) = 13 Then
                         aOutput += aText.Substring(aCnt, 1)
-                    ElseIf Asc(aText.Substring(aCnt, 1)) = 32 Then
+                    ElseIf AscW(aText.Substring(aCnt, 1)) = 32 Then
                         aOutput += aText.Substring(aCnt, 1)
-                    ElseIf Asc(aText.Substring(aCnt, 1)) >= 33 And Asc(aText.Substring(aCnt, 1)) <= 126 Then
+                    ElseIf AscW(aText.Substring(aCnt, 1)) >= 33 And AscW(aText.Substring(aCnt, 1)) <= 126 Then
                         aOutput += aText.Substring(aCnt, 1)
                     Else
                         ' Any other character is encoded to its bytes in the chosen character set.
                         ' UrlEncode's %xx is then rewritten as =XX, so あ in Shift_JIS becomes
                         ' "=82=A0".
                         Dim aChar As String = aText.Substring(aCnt, 1)
+                        ' A surrogate pair is one character and is encoded together.
+                        If Char.IsSurrogatePair(aText, aCnt) Then
+                            aChar = aText.Substring(aCnt, 2)
+                            aCnt += 1
+                        End If
                         aChar = System.Web.HttpUtility.UrlEncode(aChar, System.Text.Encoding.GetEncoding(cmbChrCode.Text))
                         aChar = aChar.Replace("%", "=").ToUpper
                         aOutput += aChar
@@ -450,6 +456,8 @@ Public Class frmMain
                 aChkTxt = aChkTxt.Replace("=" & vbCrLf, "")
                 aChkTxt = aChkTxt.Replace("=" & vbCr, "")
                 aChkTxt = aChkTxt.Replace("=" & vbLf, "")
+                ' A literal "%" or "+" is escaped, so that UrlDecode below keeps it as it is.
+                aChkTxt = aChkTxt.Replace("%", "%25").Replace("+", "%2B")
                 Dim aCnt As Integer = 0
                 Dim aPos As Integer = 0
                 Do While aCnt <= aChkTxt.Length - 1

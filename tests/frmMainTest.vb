@@ -72,6 +72,10 @@ Public Class frmMainTest
         Assert.Equal("a=3Db =82=A0", Change("QuotedPrintableエンコード", "SHIFT-JIS", "a=b あ"))
         Assert.Equal("a=b あ", Change("QuotedPrintableデコード", "SHIFT-JIS", "a=3Db =82=A0"))
         Assert.Equal("abcd", Change("QuotedPrintableデコード", "SHIFT-JIS", "ab=" & vbCrLf & "cd"))
+        ' 「+」と「%」付きの文字はそのまま残る
+        Assert.Equal("1+1=2 %41", Change("QuotedPrintableデコード", "SHIFT-JIS", "1+1=3D2 %41"))
+        ' システムのコードページにない文字もエンコードされる
+        Assert.Equal("=ED=95=9C=C3=A9=F0=9F=98=80", Change("QuotedPrintableエンコード", "UTF-8", "한é😀"))
     End Sub
 
     <Fact>
