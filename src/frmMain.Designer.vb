@@ -34,7 +34,7 @@ Partial Class frmMain
         Me.stsLabel = New System.Windows.Forms.ToolStripStatusLabel
         Me.chkGet = New System.Windows.Forms.CheckBox
         Me.chkUni = New System.Windows.Forms.CheckBox
-        Me.Button1 = New System.Windows.Forms.Button
+        Me.btnOutToIn = New System.Windows.Forms.Button
         Me.StatusStrip1.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -183,23 +183,23 @@ Partial Class frmMain
         Me.chkUni.Text = "%u9999形式で変換"
         Me.chkUni.UseVisualStyleBackColor = True
         '
-        'Button1
+        'btnOutToIn
         '
-        Me.Button1.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.Button1.Font = New System.Drawing.Font("ＭＳ ゴシック", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.Button1.Location = New System.Drawing.Point(918, 22)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(80, 22)
-        Me.Button1.TabIndex = 6
-        Me.Button1.Text = "出力→入力"
-        Me.Button1.UseVisualStyleBackColor = True
+        Me.btnOutToIn.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.btnOutToIn.Font = New System.Drawing.Font("ＭＳ ゴシック", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.btnOutToIn.Location = New System.Drawing.Point(918, 22)
+        Me.btnOutToIn.Name = "btnOutToIn"
+        Me.btnOutToIn.Size = New System.Drawing.Size(80, 22)
+        Me.btnOutToIn.TabIndex = 6
+        Me.btnOutToIn.Text = "出力→入力"
+        Me.btnOutToIn.UseVisualStyleBackColor = True
         '
         'frmMain
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(1010, 349)
-        Me.Controls.Add(Me.Button1)
+        Me.Controls.Add(Me.btnOutToIn)
         Me.Controls.Add(Me.btnClear)
         Me.Controls.Add(Me.btnChange)
         Me.Controls.Add(Me.chkGet)
@@ -237,5 +237,5 @@ Partial Class frmMain
     Friend WithEvents stsLabel As System.Windows.Forms.ToolStripStatusLabel
     Friend WithEvents chkGet As System.Windows.Forms.CheckBox
     Friend WithEvents chkUni As System.Windows.Forms.CheckBox
-    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents btnOutToIn As System.Windows.Forms.Button
 End Class

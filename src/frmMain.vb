@@ -123,7 +123,7 @@ Public Class frmMain
             txtOut.Text = ""
 
             ' Methods are chosen by comparing the combo's display text. These strings must stay
-            ' identical to the designer items and to the ones in Button1_Click and
+            ' identical to the designer items and to the ones in btnOutToIn_Click and
             ' cmbMethod_SelectedIndexChanged.
             If cmbMethod.Text = "URLエンコード" Then
                 'URLエンコード
@@ -526,7 +526,7 @@ Public Class frmMain
         End Try
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+    Private Sub btnOutToIn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOutToIn.Click
         Dim aClassName As String
         Dim aMethodName As String
         With New System.Diagnostics.StackTrace(False)

@@ -95,7 +95,7 @@ Public Class frmMainTest
     <Fact>
     Public Sub ClearAndOutputToInput()
         Change("URLエンコード", "SHIFT-JIS", "あ")
-        CType(Ctl(mForm, "Button1"), Button).PerformClick()
+        CType(Ctl(mForm, "btnOutToIn"), Button).PerformClick()
         Assert.Equal("%82%A0", Ctl(mForm, "txtIn").Text)
         Assert.Equal("", Ctl(mForm, "txtOut").Text)
         Assert.Equal("URLデコード", Ctl(mForm, "cmbMethod").Text)
