@@ -255,14 +255,13 @@ Public Class frmMain
                             End If
                             ' The "00" prefix and the last two characters give zero-padded hex, so
                             ' byte 5 becomes "05".
-                            Dim HiByte As String = "00" & Hex(aByteArray(aCnt2)).ToUpper
-                            Dim LoByte As String = "00" & Hex(aByteArray(aCnt2 + 1)).ToUpper
-                            HiByte = HiByte.Substring(HiByte.Length - 2, 2)
-                            LoByte = LoByte.Substring(LoByte.Length - 2, 2)
+                            Dim aLoByte As String = "00" & Hex(aByteArray(aCnt2)).ToUpper
+                            Dim aHiByte As String = "00" & Hex(aByteArray(aCnt2 + 1)).ToUpper
+                            aLoByte = aLoByte.Substring(aLoByte.Length - 2, 2)
+                            aHiByte = aHiByte.Substring(aHiByte.Length - 2, 2)
                             ' UNICODE bytes are little-endian, so the second byte is written
                             ' first. For あ the bytes 42 30 give %u3042.
-                            Dim aOut As String = "%u" & LoByte & HiByte
-                            sb.Append(aOut)
+                            sb.Append("%u" & aHiByte & aLoByte)
                         Next
                     Else
                         For aCnt2 As Integer = 0 To UBound(aByteArray)
