@@ -283,14 +283,14 @@ Public Class frmMain
                 Dim aTxt As String = txtIn.Text
                 ' All spaces and line breaks are stripped, repeating until a pass removes nothing,
                 ' so codes may be wrapped or spaced freely.
-                Dim aPrevTxt As Integer
+                Dim aPrevLength As Integer
                 Do
-                    aPrevTxt = aTxt.Length
+                    aPrevLength = aTxt.Length
                     aTxt = aTxt.Replace(" ", "")
                     aTxt = aTxt.Replace(vbCrLf, "")
                     aTxt = aTxt.Replace(vbCr, "")
                     aTxt = aTxt.Replace(vbLf, "")
-                Loop While aTxt.Length <> aPrevTxt
+                Loop While aTxt.Length <> aPrevLength
 
                 Dim aByteArray() As Byte = New Byte() {}
                 If cmbChrCode.Text = "UNICODE" And chkUni.Checked = True Then
@@ -298,19 +298,19 @@ Public Class frmMain
                     ' 30 then 42.
                     aTxt = aTxt.Replace("%%", "%")
                     aTxt = aTxt.Replace("%u", "")
-                    For iLen As Integer = 0 To aTxt.Length - 1 Step 2
+                    For aPos As Integer = 0 To aTxt.Length - 1 Step 2
                         ' The array grows by one byte per two-character group. A group that fails
                         ' to parse, including a single trailing character, leaves a zero byte.
                         ReDim Preserve aByteArray(UBound(aByteArray) + 1)
                         Try
-                            aByteArray(iLen / 2) = CType("&H" + aTxt.Substring(iLen, 2), Byte)
+                            aByteArray(aPos / 2) = CType("&H" + aTxt.Substring(aPos, 2), Byte)
                             ' The second byte of each four-digit group is swapped with the first,
                             ' producing the little-endian order of UNICODE. "3042" becomes 42 30,
                             ' which is あ.
-                            If iLen Mod 4 = 2 Then
-                                Dim wk As Byte = aByteArray(iLen / 2)
-                                aByteArray(iLen / 2) = aByteArray((iLen / 2) - 1)
-                                aByteArray((iLen / 2) - 1) = wk
+                            If aPos Mod 4 = 2 Then
+                                Dim wk As Byte = aByteArray(aPos / 2)
+                                aByteArray(aPos / 2) = aByteArray((aPos / 2) - 1)
+                                aByteArray((aPos / 2) - 1) = wk
                             End If
                         Catch ex As Exception
                             '無視
@@ -319,10 +319,10 @@ Public Class frmMain
                 Else
                     ' Two hex digits always fit in a Byte. Only non-hex text or a trailing single
                     ' digit throws, leaving a zero byte.
-                    For iLen As Integer = 0 To aTxt.Length - 1 Step 2
+                    For aPos As Integer = 0 To aTxt.Length - 1 Step 2
                         ReDim Preserve aByteArray(UBound(aByteArray) + 1)
                         Try
-                            aByteArray(iLen / 2) = CType("&H" + aTxt.Substring(iLen, 2), Byte)
+                            aByteArray(aPos / 2) = CType("&H" + aTxt.Substring(aPos, 2), Byte)
                         Catch ex As Exception
                             '無視
                         End Try
@@ -376,23 +376,23 @@ Public Class frmMain
                 'コード→文字
 
                 Dim aTxt As String = txtIn.Text
-                Dim aPrevTxt As Integer
+                Dim aPrevLength As Integer
                 Do
-                    aPrevTxt = aTxt.Length
+                    aPrevLength = aTxt.Length
                     aTxt = aTxt.Replace(" ", "")
                     aTxt = aTxt.Replace(vbCrLf, "")
                     aTxt = aTxt.Replace(vbCr, "")
                     aTxt = aTxt.Replace(vbLf, "")
-                Loop While aTxt.Length <> aPrevTxt
+                Loop While aTxt.Length <> aPrevLength
 
                 Dim aByteArray() As Byte = New Byte() {}
                 ' Input is read in fixed groups of three digits, with no separator. A group above
                 ' 255, non-numeric text or a trailing group of one or two digits throws and leaves
                 ' a zero byte.
-                For iLen As Integer = 0 To aTxt.Length - 1 Step 3
+                For aPos As Integer = 0 To aTxt.Length - 1 Step 3
                     ReDim Preserve aByteArray(UBound(aByteArray) + 1)
                     Try
-                        aByteArray(iLen / 3) = CType(aTxt.Substring(iLen, 3), Byte)
+                        aByteArray(aPos / 3) = CType(aTxt.Substring(aPos, 3), Byte)
                     Catch ex As Exception
                         '無視
                     End Try
