@@ -141,26 +141,26 @@ Public Class frmMain
                         ' aPart holds everything up to and including the current "?" or "&". aPost
                         ' holds the rest, from the next "&" onward.
                         Dim aPart As String = aText.Substring(0, aStartPos + 1)
-                        Dim aText2 As String = aText.Substring(aStartPos + 1)
+                        Dim aValue As String = aText.Substring(aStartPos + 1)
                         Dim aPost As String = ""
-                        Dim aPos As Integer = aText2.IndexOf("&")
+                        Dim aPos As Integer = aValue.IndexOf("&")
                         If 0 <= aPos Then
-                            aPost = aText2.Substring(aPos)
-                            aText2 = aText2.Substring(0, aPos)
+                            aPost = aValue.Substring(aPos)
+                            aValue = aValue.Substring(0, aPos)
                         End If
-                        aPos = aText2.IndexOf("=")
+                        aPos = aValue.IndexOf("=")
                         If 0 <= aPos Then
-                            aPart += aText2.Substring(0, aPos + 1)
-                            aText2 = aText2.Substring(aPos + 1)
+                            aPart += aValue.Substring(0, aPos + 1)
+                            aValue = aValue.Substring(aPos + 1)
                         End If
                         ' In Shift_JIS, "a.php?x=あ&y=1" becomes "a.php?x=%82%a0&y=1" here, before
                         ' the uppercasing below.
-                        aText2 = System.Web.HttpUtility.UrlEncode(aText2, System.Text.Encoding.GetEncoding(cmbChrCode.Text))
-                        aText = aPart + aText2 + aPost
+                        aValue = System.Web.HttpUtility.UrlEncode(aValue, System.Text.Encoding.GetEncoding(cmbChrCode.Text))
+                        aText = aPart + aValue + aPost
                         ' The search resumes right after the encoded value, at the "&" that begins
                         ' aPost. An "&" inside a value was encoded as %26 and cannot be found
                         ' again.
-                        aStartPos = aText.IndexOf("&", aPart.Length + aText2.Length)
+                        aStartPos = aText.IndexOf("&", aPart.Length + aValue.Length)
                     Loop
                 Else
                     '全体を対象とする
