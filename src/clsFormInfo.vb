@@ -3,13 +3,13 @@
 '-----------------------------------------------------------------------+
 Public Class clsFormInfo
 
-    Public Shared Sub SaveFromSize(ByVal aName As String, ByVal aLeft As Integer, ByVal aTop As Integer, _
+    Public Shared Sub SaveFormSize(ByVal aName As String, ByVal aLeft As Integer, ByVal aTop As Integer, _
                                    ByVal aWidth As Integer, ByVal aHeight As Integer, ByVal aWState As FormWindowState)
         Dim aPath As String = System.IO.Path.Combine(System.AppDomain.CurrentDomain.BaseDirectory, aName & ".pos")
         System.IO.File.WriteAllText(aPath, String.Join(",", aLeft, aTop, aWidth, aHeight, CInt(aWState)))
     End Sub
 
-    Public Shared Sub ReadFromSize(ByVal aName As String, ByRef aLeft As Integer, ByRef aTop As Integer, _
+    Public Shared Sub ReadFormSize(ByVal aName As String, ByRef aLeft As Integer, ByRef aTop As Integer, _
                                    ByRef aWidth As Integer, ByRef aHeight As Integer, ByRef aWState As FormWindowState)
         Dim aPath As String = System.IO.Path.Combine(System.AppDomain.CurrentDomain.BaseDirectory, aName & ".pos")
         If Not System.IO.File.Exists(aPath) Then

@@ -28,7 +28,7 @@ Public Class frmMain
             WriteTraceLog(aClassName & "." & aMethodName & "-----開始-----")
 
             'ウィンドウサイズ、位置の復元
-            clsFormInfo.ReadFromSize(Me.Name, aLeft, aTop, aWidth, aHeight, aWState)
+            clsFormInfo.ReadFormSize(Me.Name, aLeft, aTop, aWidth, aHeight, aWState)
             ' The saved bounds are applied before WindowState, so a form restored as maximized
             ' still has the saved normal size and position.
             Me.Left = aLeft
@@ -68,7 +68,7 @@ Public Class frmMain
         Try
             'ウィンドウサイズ、位置の保存(最小化・最大化中は通常時のサイズ、位置)
             Dim aBounds As System.Drawing.Rectangle = If(Me.WindowState = FormWindowState.Normal, Me.Bounds, Me.RestoreBounds)
-            clsFormInfo.SaveFromSize(Me.Name, aBounds.Left, aBounds.Top, aBounds.Width, aBounds.Height, Me.WindowState)
+            clsFormInfo.SaveFormSize(Me.Name, aBounds.Left, aBounds.Top, aBounds.Width, aBounds.Height, Me.WindowState)
 
             WriteTraceLog(aClassName & "." & aMethodName & "-----終了-----")
         Catch ex As Exception
